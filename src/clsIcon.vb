@@ -13,7 +13,7 @@ Public Class clsIcon
     ''' default application icon, so a set's row is never lost. asTypeName is not read.
     ''' </summary>
     Public Shared Function GetDefaultIcon(ByVal asPath As String, ByVal aSize As IconSize, ByVal asTypeName As String) As System.Drawing.Icon
-        Dim oIcon As System.Drawing.Icon
+        Dim oIcon As System.Drawing.Icon = Nothing
         Dim iSize As Integer = 16
         If aSize = IconSize.LargeIcon Then iSize = 32
 
