@@ -198,6 +198,8 @@ Module modCommon
         Dim sFilename As String
         sFilename = ""
         sDate = ""
+        ' Mono returns scanned paths with "/"; everything after the scan splits and joins on "\".
+        asFile = Replace(asFile, "/", "\")
 
         If ScanFileDatesMustMatch Then
             ' With dates required, only files sharing the same day can form a set.
@@ -205,7 +207,7 @@ Module modCommon
         End If
 
         If ScanFileNamesMustMatch Then
-            sFilename = LCase(FileName(sFilename))
+            sFilename = LCase(FileName(asFile))
         End If
 
         sLine = Format(adBytes, "000000000000000") & sFilename & sDate & " > " & asFile & " " & Format(adBytes, "0") & " " & Format(adDate, "d")

@@ -395,46 +395,31 @@ nextset:
             Dim int As Integer
             If acFiles.Count > 1 Then
                 Dim lngCurrentVersion As Integer
-                lngCurrentVersion = -999
-                For i = 1 To acFiles.Count
-                    Dim cMainFile As clsFile
-                    cMainFile = acFiles.Item(i)
-                    ' Only consecutive entries with the same Version form a group.
-                    If cMainFile.Version <> lngCurrentVersion Then
-                        ' Groups of one file are not written.
-                        If lngGroupFileCount > 1 Then
-
-                            tempSetNumber += 1
-                            PrintLine(hTemp, "#set " & CStr(tempSetNumber))
-
-                            For int = 0 To ioArray.Count - 1
-                                PrintLine(hTemp, ioArray.Item(int))
-                            Next
+                ' Every Version held by two or more files is one set, wherever its files stand.
+                For lngCurrentVersion = 1 To lngMainVersion
+                    ioArray = New ArrayList
+                    lngGroupFileCount = 0
+                    For i = 1 To acFiles.Count
+                        Dim cMainFile As clsFile
+                        cMainFile = acFiles.Item(i)
+                        If cMainFile.Version = lngCurrentVersion Then
+                            lngGroupFileCount = lngGroupFileCount + 1
+                            ' Each line starts with a space. The reader trims it off again.
+                            ioArray.Add(" " & cMainFile.Filename)
+                            ' FileLOF is -1 if the size could not be read. The date is the creation time.
+                            ioArray.Add(" " & CStr(cMainFile.FileLOF) & " " & Format(cMainFile.Filedate, "MM/dd/yyyy"))
                         End If
-
-
-                        ioArray = New ArrayList
-                        lngCurrentVersion = cMainFile.Version
-                        lngGroupFileCount = 0
-                    End If
-                    lngGroupFileCount = lngGroupFileCount + 1
-
-
-                    ' Each line starts with a space. The reader trims it off again.
-                    ioArray.Add(" " & cMainFile.Filename)
-                    ' FileLOF is -1 if the size could not be read. The date is the creation time.
-                    ioArray.Add(" " & CStr(cMainFile.FileLOF) & " " & Format(cMainFile.Filedate, "MM/dd/yyyy"))
-                Next
-                If lngGroupFileCount > 1 Then
-
-
-                    tempSetNumber += 1
-                    PrintLine(hTemp, "#set " & CStr(tempSetNumber))
-
-                    For int = 0 To ioArray.Count - 1
-                        PrintLine(hTemp, ioArray.Item(int))
                     Next
-                End If
+                    ' Groups of one file are not written.
+                    If lngGroupFileCount > 1 Then
+                        tempSetNumber += 1
+                        PrintLine(hTemp, "#set " & CStr(tempSetNumber))
+
+                        For int = 0 To ioArray.Count - 1
+                            PrintLine(hTemp, ioArray.Item(int))
+                        Next
+                    End If
+                Next
 
             End If
 
