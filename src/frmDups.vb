@@ -297,6 +297,8 @@ Public Class frmDups
         currentSetNumber = CType(Val(GetSetting("DFF2", "Settings", "currentsetnumber", "1")), Integer)
 
         PopulateListbox(True)
+        ' The timer reloads the list after the key commands and a change of view.
+        Me.Timer1.Enabled = True
         PageIsLoading = False
 
     End Sub
@@ -640,12 +642,11 @@ Public Class frmDups
             sFilename = Me.listViewSet.SelectedItems.Item(i).Text
             sPath = Me.listViewSet.SelectedItems.Item(i).SubItems(1).Text
             Try
-                ' The entry is added before the delete is tried, so a file whose delete fails is
-                ' also taken out of the set.
-                sSuccessfulDeleteFileList &= " *" & sPath & "\" & sFilename & "* "
                 '' Remove the read-only attribute if it exists
                 File.SetAttributes(sPath & "\" & sFilename, FileAttributes.Normal)
                 File.Delete(sPath & "\" & sFilename)
+                ' Only deletes that succeed are listed, so a failed file stays in the set.
+                sSuccessfulDeleteFileList &= " *" & sPath & "\" & sFilename & "* "
                 iDeletedFiles += 1
 
             Catch ex

@@ -38,8 +38,8 @@ Public Class frmIgnore
 
         Dim sPath As String
         sPath = SelectPath("")
-        ' A "*CANCEL*" result leaves the list unchanged.
-        If sPath <> "*CANCEL*" Then
+        ' After Cancel SelectPath returns "", which leaves the list unchanged.
+        If sPath <> "" Then
             If Len(Me.txtPaths.Text) > 0 AndAlso Mid(Me.txtPaths.Text, Len(Me.txtPaths.Text), 1) <> "," Then Me.txtPaths.Text &= ", "
             Me.txtPaths.Text &= sPath
         End If
