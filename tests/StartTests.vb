@@ -1,6 +1,3 @@
-Imports Xunit.Abstractions
-Imports Xunit.Sdk
-
 ''' <summary>
 ''' Runs the test methods of a class in the order of their names.
 ''' </summary>

@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
@@ -8,8 +6,6 @@ Imports System.Reflection
 ''' box, "FolderBrowserDialog" for the folder picker, else the form's type name.
 ''' </summary>
 Friend Module modUI
-    Public Seen As List(Of String)
-
     ''' <summary>
     ''' Runs aAction. Each modal window that opens meanwhile is recorded, and once it is the top one
     ''' it is handed to aAnswer, posted to its own message loop so that the answer may open further
@@ -20,19 +16,19 @@ Friend Module modUI
         Dim oSeenForms As New List(Of Form)
         Dim oDone As New List(Of Form)
         Dim oTimer As New Timer
-        Seen = New List(Of String)
+        Dim oSeen As New List(Of String)
         oTimer.Interval = 50
         AddHandler oTimer.Tick, Sub()
                                     Dim oTop As Form = Nothing
                                     For Each oForm As Form In Application.OpenForms
                                         If oForm.Visible AndAlso oForm.Modal Then
                                             oTop = oForm
-                                            If Not oSeenForms.Contains(oForm) Then oSeenForms.Add(oForm) : Seen.Add(Describe(oForm))
+                                            If Not oSeenForms.Contains(oForm) Then oSeenForms.Add(oForm) : oSeen.Add(Describe(oForm))
                                         End If
                                     Next
                                     If oTop IsNot Nothing AndAlso Not oDone.Contains(oTop) Then
                                         oDone.Add(oTop)
-                                        Dim sName As String = Seen(oSeenForms.IndexOf(oTop))
+                                        Dim sName As String = oSeen(oSeenForms.IndexOf(oTop))
                                         oTop.BeginInvoke(New MethodInvoker(Sub() Answer(oTop, sName, aAnswer)))
                                     End If
                                 End Sub
@@ -43,7 +39,7 @@ Friend Module modUI
             oTimer.Dispose()
         End Try
         Settle()
-        Return Seen
+        Return oSeen
     End Function
 
     ''' <summary>
