@@ -132,22 +132,22 @@ Friend Class TestTree
     ''' The sets in the found file, each as its file names in order, joined by ",".
     ''' </summary>
     Public Function Sets() As List(Of String)
-        Dim oSets As New List(Of String)
-        If Not File.Exists(fileDataExactFound) Then Return oSets
+        Dim oSets As New List(Of List(Of String))
+        If Not File.Exists(fileDataExactFound) Then Return New List(Of String)
         Dim asLines() As String = File.ReadAllLines(fileDataExactFound)
         Dim i As Integer = 0
         While i < asLines.Length
             If asLines(i).StartsWith("#set ") Then
                 Assert.Equal("#set " & (oSets.Count + 1), asLines(i))
-                oSets.Add("")
+                oSets.Add(New List(Of String))
                 i += 1
             Else
-                Dim sName As String = FileName(asLines(i))
-                oSets(oSets.Count - 1) &= If(oSets(oSets.Count - 1) = "", "", ",") & sName
+                ' A path line, then its size and date line.
+                oSets.Last().Add(FileName(asLines(i)))
                 i += 2
             End If
         End While
-        Return oSets.Select(Function(s) String.Join(",", s.Split(","c).OrderBy(Function(n) n, StringComparer.Ordinal))).ToList()
+        Return oSets.Select(Function(oSet) String.Join(",", oSet.OrderBy(Function(sName) sName, StringComparer.Ordinal))).ToList()
     End Function
 End Class
 
@@ -166,7 +166,7 @@ Friend Module modMainWindow
     ''' Presses aKey on the form; KeyPreview hands every key to the form's KeyDown.
     ''' </summary>
     Public Sub Press(ByVal ofrm As Form, ByVal aKey As Keys)
-        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ofrm, {New KeyEventArgs(aKey)})
+        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(ofrm, {New KeyEventArgs(aKey)})
         Settle()
     End Sub
 
