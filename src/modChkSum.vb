@@ -4,7 +4,7 @@ Module modChkSum
     ''' missing, and -1 on cancel. Byte order does not count, so "AB" and "BA" give the same sum.
     ''' </summary>
     Public Function FileChkSum(ByVal asFile As String, ByRef ofrmScanStatus As frmScanStatus) As Double
-        Dim fileNum As Integer, sTot As Double, sBuf10000 As String, sBuf1000 As String, sBuf100 As String, sBuf10 As String, sBuf1 As String, I As Integer, bytesLeft As Long
+        Dim fileNum As Integer, sTot As Double, sBuf10000 As String, sBuf1000 As String, sBuf100 As String, sBuf10 As String, sBuf1 As String, I As Integer, bytesLeft As Long, lngScale As Long
         sTot = 0
         If System.IO.File.Exists(asFile) = True Then
             fileNum = FreeFile()
@@ -18,15 +18,17 @@ Module modChkSum
                 sBuf10 = StrDup(10, " ")
                 sBuf1 = " "
                 bytesLeft = LOF(fileNum)
+                ' The bar holds an Integer, so a file over 2 GB is shown in steps of lngScale bytes.
+                lngScale = bytesLeft \ Integer.MaxValue + 1
                 ' With Minimum at 1, position 0 on the first pass is skipped. A 25,000-byte file
                 ' shows 10000, then 20000, then 21000 and so on.
                 ofrmScanStatus.pbar2.Minimum = 1
-                ofrmScanStatus.pbar2.Maximum = bytesLeft
+                ofrmScanStatus.pbar2.Maximum = bytesLeft \ lngScale
                 ofrmScanStatus.pbar2.Visible = True
                 Dim pos As Long
                 ' Cancel is checked once per chunk, and DoEvents lets the Cancel click be handled.
                 While bytesLeft > 0 And CancelScan = False
-                    pos = ofrmScanStatus.pbar2.Maximum - bytesLeft
+                    pos = ofrmScanStatus.pbar2.Maximum - bytesLeft \ lngScale
                     If pos >= ofrmScanStatus.pbar2.Minimum And pos <= ofrmScanStatus.pbar2.Maximum Then
                         ofrmScanStatus.pbar2.Value = pos
                         Application.DoEvents()

@@ -143,7 +143,8 @@ Module modCommon
         'sort data in exact file from longest to shortest
         Dim i As Integer
         Dim sLine As String
-        Dim srtlst As New SortedList
+        ' Ordinal, so a name that differs only by a hyphen cannot sort between two equal keys.
+        Dim srtlst As New SortedList(StringComparer.Ordinal)
 
         If File.Exists(fileDataExactSort) Then
             Kill(fileDataExactSort)
@@ -334,9 +335,9 @@ Module modCommon
         'compare extension to wanted filetypes
         'case insensitive
         sExt = LCase(Trim(sExt))
-        ' An empty ScanFileTypes accepts every file. InStr is a substring test, so an extension
-        ' "do" also passes against "*.doc".
-        If ScanFileTypes = "" Or InStr(LCase(ScanFileTypes), "." & sExt) > 0 Then
+        ' An empty ScanFileTypes accepts every file. The comma after each type keeps an extension
+        ' "do" from passing against "*.doc".
+        If ScanFileTypes = "" Or InStr(Replace(LCase(ScanFileTypes), " ", "") & ",", "." & sExt & ",") > 0 Then
             AnalyzeFile(path, aFrmStatus)
         End If
     End Sub

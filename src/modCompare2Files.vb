@@ -26,6 +26,7 @@ Module modCompare2Files
         Dim lnLOF As Long
         Dim lnProgress As Long
         Dim liBlockSize As Integer
+        Dim lngScale As Long
 
         'initialize files match to true
         'if any step does not match this is set to false
@@ -53,8 +54,10 @@ Module modCompare2Files
         'set up staus bar for compare
         ofrmScanStatus.pbar2.Minimum = 1
         ' Minimum is 1, so the first pass, with progress 0, leaves the bar untouched. The range
-        ' test below keeps Value inside the bounds.
-        ofrmScanStatus.pbar2.Maximum = oFile1.FileLOF
+        ' test below keeps Value inside the bounds. The bar holds an Integer, so a file over 2 GB
+        ' is shown in steps of lngScale bytes.
+        lngScale = oFile1.FileLOF \ Integer.MaxValue + 1
+        ofrmScanStatus.pbar2.Maximum = oFile1.FileLOF \ lngScale
         ofrmScanStatus.pbar2.Visible = True
         Try
             hFile1 = FreeFile()
@@ -83,7 +86,7 @@ Module modCompare2Files
             Do While lnLOF > 0 And Not CancelScan
 
                 'update status bar
-                lnProgress = ofrmScanStatus.pbar2.Maximum - lnLOF
+                lnProgress = ofrmScanStatus.pbar2.Maximum - lnLOF \ lngScale
                 If lnProgress >= ofrmScanStatus.pbar2.Minimum And lnProgress <= ofrmScanStatus.pbar2.Maximum Then
                     ofrmScanStatus.pbar2.Value = lnProgress
                     System.Windows.Forms.Application.DoEvents()
@@ -96,7 +99,7 @@ Module modCompare2Files
                     FileGet(hFile1, b10000)
                     FileGet(hFile2, bb10000)
                     lnLOF = lnLOF - 10000
-                    If Not String.Compare(b10000, bb10000) = 0 Then
+                    If Not String.CompareOrdinal(b10000, bb10000) = 0 Then
                         FilesMatch = False
                         GoTo FinishAndExit
                     End If
@@ -104,7 +107,7 @@ Module modCompare2Files
                     FileGet(hFile1, b1000)
                     FileGet(hFile2, bb1000)
                     lnLOF = lnLOF - 1000
-                    If Not String.Compare(b1000, bb1000) = 0 Then
+                    If Not String.CompareOrdinal(b1000, bb1000) = 0 Then
                         FilesMatch = False
                         GoTo FinishAndExit
                     End If
@@ -112,7 +115,7 @@ Module modCompare2Files
                     FileGet(hFile1, b100)
                     FileGet(hFile2, bb100)
                     lnLOF = lnLOF - 100
-                    If Not String.Compare(b100, bb100) = 0 Then
+                    If Not String.CompareOrdinal(b100, bb100) = 0 Then
                         FilesMatch = False
                         GoTo FinishAndExit
                     End If
@@ -120,7 +123,7 @@ Module modCompare2Files
                     FileGet(hFile1, b10)
                     FileGet(hFile2, bb10)
                     lnLOF = lnLOF - 10
-                    If Not String.Compare(b10, bb10) = 0 Then
+                    If Not String.CompareOrdinal(b10, bb10) = 0 Then
                         FilesMatch = False
                         GoTo FinishAndExit
                     End If
@@ -128,19 +131,20 @@ Module modCompare2Files
                     FileGet(hFile1, b1)
                     FileGet(hFile2, bb1)
                     lnLOF = lnLOF - 1
-                    If Not String.Compare(b1, bb1) = 0 Then
+                    If Not String.CompareOrdinal(b1, bb1) = 0 Then
                         FilesMatch = False
                         GoTo FinishAndExit
                     End If
                 End If
             Loop
         Catch ex As Exception
-            ' An exception ends the compare with FilesMatch still holding its last value.
+            ' A file that cannot be opened or read is not reported as a match.
             Debug.WriteLine(ex.Message)
+            FilesMatch = False
         End Try
-        ofrmScanStatus.pbar2.Visible = False
 
 FinishAndExit:
+        ofrmScanStatus.pbar2.Visible = False
 
         'close files
         Try

@@ -57,6 +57,16 @@ Public Class ScanTests
     End Sub
 
     <Fact>
+    Public Sub NamesThatDifferByAHyphenDoNotSplitASet()
+        Dim oTree As New TestTree
+        oTree.Add("x/ab.txt", SAME)
+        oTree.Add("y/a-b.txt", SAME)
+        oTree.Add("z/ab.txt", SAME)
+
+        Assert.Equal({"ab.txt,ab.txt"}, oTree.Scan("*.txt", abNamesMustMatch:=True))
+    End Sub
+
+    <Fact>
     Public Sub SetsOfMoreThanTenGoThroughTheChecksum()
         Dim oTree As New TestTree
         For i As Integer = 1 To 6
@@ -77,6 +87,44 @@ Public Class ScanTests
 
         Assert.True(FilesMatch(NewFile(oTree.Add("m1", sText)), NewFile(oTree.Add("m2", sText)), ofrm))
         Assert.False(FilesMatch(NewFile(oTree.Add("m3", sText)), NewFile(oTree.Add("m4", Left(sText, 12344) & "n")), ofrm))
+        ' Nulls count as data: a culture compare would skip them and call these ten bytes the same.
+        Assert.False(FilesMatch(NewFile(oTree.Add("z1", "a" & StrDup(9, vbNullChar))), NewFile(oTree.Add("z2", StrDup(9, vbNullChar) & "a")), ofrm))
+        ' A file that cannot be opened, such as one another program holds locked, is no match.
+        Dim sLocked As String = oTree.Add("m5", sText)
+        Using oLock As New FileStream(sLocked, FileMode.Open, FileAccess.ReadWrite, FileShare.None)
+            Assert.False(FilesMatch(NewFile(oTree.Add("m6", sText)), NewFile(sLocked), ofrm))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FilesOver2GBAreComparedAndSummed()
+        Dim oTree As New TestTree
+        Dim ofrm As New frmScanStatus
+        ofrm.Timer1.Enabled = False
+        CancelScan = False
+        Dim sBig1 As String = oTree.Add("big1", "A")
+        Dim sBig2 As String = oTree.Add("big2", "B")
+        For Each sFile As String In {sBig1, sBig2}
+            ' Sparse, so the files take no room on the disk.
+            Using oStream As New FileStream(sFile, FileMode.Open)
+                oStream.SetLength(2200000000L)
+            End Using
+        Next
+
+        Assert.False(FilesMatch(NewFile(sBig1), NewFile(sBig2), ofrm))
+        ' Reading all of it takes minutes, so a timer cancels the sum once it is under way.
+        Dim oTimer As New Timer
+        oTimer.Interval = 1
+        AddHandler oTimer.Tick, Sub() CancelScan = True
+        oTimer.Start()
+        Try
+            Assert.Equal(-1.0#, FileChkSum(sBig1, ofrm))
+        Finally
+            oTimer.Dispose()
+            CancelScan = False
+            File.Delete(sBig1)
+            File.Delete(sBig2)
+        End Try
     End Sub
 
     Private Function NewFile(ByVal asFile As String) As clsFile
