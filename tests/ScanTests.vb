@@ -54,11 +54,9 @@ Public Class ScanTests
 
         Assert.Equal({"A.txt,a.txt"}, oTree.Scan("*.txt", abNamesMustMatch:=True))
         Assert.Equal({"A.txt,a.txt,b.txt"}, oTree.Scan("*.txt"))
-    End Sub
 
-    <Fact>
-    Public Sub NamesThatDifferByAHyphenDoNotSplitASet()
-        Dim oTree As New TestTree
+        ' A name that differs only by a hyphen must not sort between two equal names.
+        oTree = New TestTree
         oTree.Add("x/ab.txt", SAME)
         oTree.Add("y/a-b.txt", SAME)
         oTree.Add("z/ab.txt", SAME)
