@@ -170,8 +170,8 @@ Module modCommon
             PrintLine(hDataExactSort, srtlst.GetByIndex(i))
         Next
 
-        FileClose(New Integer() {hDataExact})
-        FileClose(New Integer() {hDataExactSort})
+        FileClose(hDataExact)
+        FileClose(hDataExactSort)
 
         ' The sorted copy replaces the unsorted file under the original name. Both handles must be
         ' closed first or the delete and move fail.
@@ -362,7 +362,7 @@ Module modCommon
             ' by the empty Catch.
             FileOpen(hFile, asFile, OpenMode.Binary, OpenAccess.Read, OpenShare.Shared)
             lnLengthOfFile = LOF(hFile)
-            FileClose(New Integer() {hFile})
+            FileClose(hFile)
 
             'is this file within bounds??
             If lnLengthOfFile >= ScanBytesMin And lnLengthOfFile <= ScanBytesMax Then

@@ -150,14 +150,14 @@ FinishAndExit:
         Try
             ' A handle of -1 means that file was never opened.
             If hFile1 <> -1 Then
-                FileClose(New Integer() {hFile1})
+                FileClose(hFile1)
             End If
         Catch ex As Exception
             Debug.WriteLine(ex.Message)
         End Try
         Try
             If hFile2 <> -1 Then
-                FileClose(New Integer() {hFile2})
+                FileClose(hFile2)
             End If
         Catch ex As Exception
             Debug.WriteLine(ex.Message)

@@ -95,8 +95,8 @@ Module modDetect
             End If
         Loop
 
-        FileClose(New Integer() {hDataExact})
-        FileClose(New Integer() {hDataExactFound})
+        FileClose(hDataExact)
+        FileClose(hDataExactFound)
 
     End Sub
 
