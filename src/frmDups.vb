@@ -277,7 +277,7 @@ Public Class frmDups
 
 
         ' Stored so the next start resumes at this set.
-        SaveSetting("DFF2", "Settings", "currentsetnumber", CType(currentSetNumber, String))
+        SaveSetting("DFF2", "Settings", "currentsetnumber", currentSetNumber)
 
         Populating = False
 
@@ -294,7 +294,7 @@ Public Class frmDups
         ChangeView(sCRLF)
 
         ' Val returns 0 for a non-numeric stored value.
-        currentSetNumber = CType(Val(GetSetting("DFF2", "Settings", "currentsetnumber", "1")), Integer)
+        currentSetNumber = Val(GetSetting("DFF2", "Settings", "currentsetnumber", "1"))
 
         PopulateListbox(True)
         ' The timer reloads the list after the key commands and a change of view.

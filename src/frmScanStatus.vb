@@ -62,7 +62,7 @@ Public Class frmScanStatus
         lastTimerSetNumber = -1
         maxSetNumber = -1
         currentSetNumber = 1
-        SaveSetting("DFF2", "Settings", "currentsetnumber", CStr(currentSetNumber))
+        SaveSetting("DFF2", "Settings", "currentsetnumber", currentSetNumber)
         Try
             Me.ofrmDups.Timer1.Enabled = True
             Me.ofrmDups.Cursor = Cursors.Default

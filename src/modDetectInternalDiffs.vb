@@ -80,7 +80,7 @@ Module modDetectInternalDiffs
                     If acFiles.Count > 0 Then
                         lngFilesAnalyzed += acFiles.Count
                         ProcessFileVersionsBasedOnQuickChkSums(acFiles, ofrmScanStatus)
-                        ofrmScanStatus.Text = CStr(lngFilesAnalyzed) & " files analyzed"
+                        ofrmScanStatus.Text = lngFilesAnalyzed & " files analyzed"
                         System.Windows.Forms.Application.DoEvents()
 
                     End If
@@ -137,7 +137,7 @@ Module modDetectInternalDiffs
             If acFiles.Count > 0 Then
                 lngFilesAnalyzed += acFiles.Count
                 ProcessFileVersionsBasedOnQuickChkSums(acFiles, ofrmScanStatus)
-                ofrmScanStatus.Text = CStr(lngFilesAnalyzed) & " files analyzed"
+                ofrmScanStatus.Text = lngFilesAnalyzed & " files analyzed"
                 System.Windows.Forms.Application.DoEvents()
 
             End If
@@ -407,13 +407,13 @@ nextset:
                             ' Each line starts with a space. The reader trims it off again.
                             ioArray.Add(" " & cMainFile.Filename)
                             ' FileLOF is -1 if the size could not be read. The date is the creation time.
-                            ioArray.Add(" " & CStr(cMainFile.FileLOF) & " " & Format(cMainFile.Filedate, "MM/dd/yyyy"))
+                            ioArray.Add(" " & cMainFile.FileLOF & " " & Format(cMainFile.Filedate, "MM/dd/yyyy"))
                         End If
                     Next
                     ' Groups of one file are not written.
                     If lngGroupFileCount > 1 Then
                         tempSetNumber += 1
-                        PrintLine(hTemp, "#set " & CStr(tempSetNumber))
+                        PrintLine(hTemp, "#set " & tempSetNumber)
 
                         For int = 0 To ioArray.Count - 1
                             PrintLine(hTemp, ioArray.Item(int))
