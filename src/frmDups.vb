@@ -43,7 +43,6 @@ Public Class frmDups
         Dim oListViewItem As ListViewItem
         Dim oListSubitem As ListViewItem.ListViewSubItem
         Dim i As Integer
-        Dim iTotalLines As Integer
 
 
         ' The flag is cleared on every call, before the guard below, so an earlier stop request
@@ -52,7 +51,6 @@ Public Class frmDups
         ' A call made while another populate is running returns at once and does nothing.
         If Populating Then Exit Sub
         Populating = True
-        Dim imageList As New clsIcon
 
         Me.listViewSet.Enabled = False
         Me.btnDelete.Enabled = False
@@ -141,17 +139,13 @@ Public Class frmDups
         Me.imageListSetSmall.Images.Add(Me.Icon) ' It needs 16x16
         Me.imageListSetLarge.Images.Add(Me.Icon)
 
-        Dim bSetHeader As Boolean
-        iTotalLines = 0
         iTemp = -1
-        bSetHeader = False
 
         While Not EOF(hDataExactFound) And Not StopPopulateListView
 
             line = LineInput(hDataExactFound)
             ' The set number follows the five-character prefix; "#set 12" gives 12.
             If Mid(line, 1, 5) = "#set " Then
-                iTotalLines += 1
                 iTemp = Val(Mid(line, 6))
 
                 ' If maxsetnumber = -1 then we are looking for the highest set number
@@ -165,13 +159,7 @@ Public Class frmDups
                 ' With maxSetNumber at -1 the whole file is read, so iTemp ends as the last set
                 ' number. Otherwise reading stops at the first higher set, which relies on the
                 ' renumbering in IgnoreSet and IgnoreFiles keeping sets in ascending order.
-                bSetHeader = True
             Else
-                If bSetHeader Then
-                    bSetHeader = False
-
-                End If
-
                 ' We've found the set.  Retrieve each file
                 If iTemp = currentSetNumber Then
 
@@ -496,8 +484,7 @@ Public Class frmDups
         ' Create a blank temp file to retain the unprocessed sets
         ' Copy each set to the temp file, leaving out the listed files
 
-        Dim line, sPath, sTitle, sStats As String
-        Dim sFound As String
+        Dim line, sTitle, sStats As String
 
         asFileList = LCase(asFileList)
         ' Create a blank temp file to retain the unprocessed sets
@@ -515,7 +502,6 @@ Public Class frmDups
         iCount = 0
         sStats = ""
         sTitle = ""
-        sPath = ""
         iTotalSets = 0
         While Not EOF(hDataExactFound)
 
@@ -538,9 +524,7 @@ Public Class frmDups
                 sStats = LineInput(hDataExactFound)
 
                 sTitle = "*" & LCase(sTitle) & "*"
-                If InStr(asFileList, sTitle) > 0 Then
-                    sFound = "here"
-                Else
+                If InStr(asFileList, sTitle) = 0 Then
                     iCount += 1
                     PrintLine(hTemp, line)
                     PrintLine(hTemp, sStats)

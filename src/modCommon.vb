@@ -46,7 +46,6 @@ Module modCommon
     ''' backslash), so the two compare with plain equality.
     ''' </summary>
     Public Sub BuildIgnorePathsArray()
-        Dim cs As String
         Dim i As Integer
         Dim sLine As String
         Dim sTmp As String

@@ -22,7 +22,6 @@ Module modCompare2Files
         Dim bb1000 As String
         Dim hFile1 As Integer = -1 'file handle 1
         Dim hFile2 As Integer = -1 'file handle 2
-        Dim lofFile2 As Long
         Dim lnLOF As Long
         Dim lnProgress As Long
         Dim liBlockSize As Integer

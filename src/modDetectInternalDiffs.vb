@@ -38,7 +38,6 @@ Module modDetectInternalDiffs
         Dim stext As String
         Dim sFile As String
         Dim cFile As clsFile
-        Dim lngUpdateIncrements As Long
 
 
         ' The temp file is opened for Append, so an old copy is removed first or its sets would be
@@ -57,7 +56,6 @@ Module modDetectInternalDiffs
         hTemp = FreeFile()
         FileOpen(hTemp, fileTemp, OpenMode.Append, OpenAccess.Write, OpenShare.Shared)
 
-        lngUpdateIncrements = 0
 
 
         Dim lngSetNumber As Integer
