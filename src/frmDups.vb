@@ -38,8 +38,8 @@ Public Class frmDups
         ' No need to find duplicate files again, just populate the listbox
 
         Dim line As String
-        Dim iTemp As Integer, sPath As String
-        Dim iLines As Integer = 0
+        Dim iSetNumber As Integer, sPath As String
+        Dim iBytes As Integer = 0
         Dim oListViewItem As ListViewItem
         Dim oListSubitem As ListViewItem.ListViewSubItem
         Dim i As Integer
@@ -68,9 +68,7 @@ Public Class frmDups
         hDataExactFound = FreeFile()
         If File.Exists(fileDataExactFound) Then
             FileOpen(hDataExactFound, fileDataExactFound, OpenMode.Input, OpenAccess.Read, OpenShare.Shared)
-            ' LOF gives the length in bytes, not a line count, so the test below compares 20 with
-            ' a byte count.
-            iLines = LOF(hDataExactFound)
+            iBytes = LOF(hDataExactFound)
             FileClose(hDataExactFound)
         End If
 
@@ -78,7 +76,7 @@ Public Class frmDups
             Exit Sub
         End If
 
-        If iLines < 20 Then ' rescan all the paths
+        If iBytes < 20 Then ' rescan all the paths
             Me.listViewSet.Items.Clear()
             Me.imageListSetSmall.Images.Clear()
             Me.imageListSetLarge.Images.Clear()
@@ -139,42 +137,42 @@ Public Class frmDups
         Me.imageListSetSmall.Images.Add(Me.Icon) ' It needs 16x16
         Me.imageListSetLarge.Images.Add(Me.Icon)
 
-        iTemp = -1
+        iSetNumber = -1
 
         While Not EOF(hDataExactFound) And Not StopPopulateListView
 
             line = LineInput(hDataExactFound)
             ' The set number follows the five-character prefix; "#set 12" gives 12.
             If Mid(line, 1, 5) = "#set " Then
-                iTemp = Val(Mid(line, 6))
+                iSetNumber = Val(Mid(line, 6))
 
                 ' If maxsetnumber = -1 then we are looking for the highest set number
                 If maxSetNumber = -1 Then
                 Else
 
                     ' Is the set numbered higher than the current set?  Yes? abort this
-                    If iTemp > currentSetNumber Then Exit While
+                    If iSetNumber > currentSetNumber Then Exit While
                 End If
 
-                ' With maxSetNumber at -1 the whole file is read, so iTemp ends as the last set
+                ' With maxSetNumber at -1 the whole file is read, so iSetNumber ends as the last set
                 ' number. Otherwise reading stops at the first higher set, which relies on the
                 ' renumbering in IgnoreSet and IgnoreFiles keeping sets in ascending order.
             Else
                 ' We've found the set.  Retrieve each file
-                If iTemp = currentSetNumber Then
+                If iSetNumber = currentSetNumber Then
 
-                    Dim sSizeDate As String
-                    Dim sTemp As String
-                    Dim sTitle As String
+                    Dim sDate As String
+                    Dim sExt As String
+                    Dim sLOF As String
                     sPath = ""
-                    sTitle = ""
-                    sSizeDate = ""
+                    sLOF = ""
+                    sDate = ""
 
                     ' Each file takes two lines, so the stats line is read here and the outer loop
                     ' never sees it.
                     sPath = stripTabs(line)
                     line = LineInput(hDataExactFound)
-                    parseLine(line, sTitle, sSizeDate)
+                    parseLine(line, sLOF, sDate)
 
                     Try
 
@@ -184,8 +182,8 @@ Public Class frmDups
 
                         ' this is a time-consuming step.
                         ' Files without an extension get the default icon
-                        sTemp = FileExtension(sPath)
-                        If sTemp = "" Then
+                        sExt = FileExtension(sPath)
+                        If sExt = "" Then
                             oListViewItem.ImageIndex = 0
                         Else
                             imageListSetSmall.Images.Add(clsIcon.GetDefaultIcon(sPath, clsIcon.IconSize.SmallIcon, ""))
@@ -202,12 +200,12 @@ Public Class frmDups
                         oListSubitem = New ListViewItem.ListViewSubItem
 
                         ' Val then Format: a value of "1234567" shows as "1,234,567".
-                        oListSubitem.Text = Format(Val(sTitle), "###,##0")
+                        oListSubitem.Text = Format(Val(sLOF), "###,##0")
                         oListViewItem.SubItems.Add(oListSubitem)
 
                         oListSubitem = New ListViewItem.ListViewSubItem
 
-                        oListSubitem.Text = sSizeDate
+                        oListSubitem.Text = sDate
                         oListViewItem.SubItems.Add(oListSubitem)
 
                         Me.listViewSet.Items.Add(oListViewItem)
@@ -239,7 +237,7 @@ Public Class frmDups
         ' Only after a reset of maxSetNumber does the scroll range become 1 to the last set number
         ' found.
         If maxSetNumber = -1 Then
-            maxSetNumber = iTemp
+            maxSetNumber = iSetNumber
             Me.HScrollBar1.Minimum = 1
             Me.HScrollBar1.Maximum = maxSetNumber
 
@@ -275,11 +273,11 @@ Public Class frmDups
 
         PageIsLoading = True
 
-        Dim sCRLF As String
+        Dim sView As String
         ' ChangeView treats any unknown stored value as Details.
-        sCRLF = GetSetting("DFF2", "Settings", "listview.view", "details")
-        Me.cboView.Text = sCRLF
-        ChangeView(sCRLF)
+        sView = GetSetting("DFF2", "Settings", "listview.view", "details")
+        Me.cboView.Text = sView
+        ChangeView(sView)
 
         ' Val returns 0 for a non-numeric stored value.
         currentSetNumber = Val(GetSetting("DFF2", "Settings", "currentsetnumber", "1"))
@@ -331,7 +329,7 @@ Public Class frmDups
 
     End Sub
 
-    Private Sub cboView_SelectedIndexChanged_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboView.SelectedIndexChanged
+    Private Sub cboView_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboView.SelectedIndexChanged
         ChangeView(Me.cboView.Text)
         SaveSetting("DFF2", "Settings", "listview.view", LCase(Me.cboView.Text))
         ' No set is numbered -1, so the next timer tick sees a different set number and reloads
@@ -406,7 +404,7 @@ Public Class frmDups
     ''' parameter is used only in the last-set test below.
     ''' </summary>
     Private Sub IgnoreSet(ByVal aiSetNumber As Integer)
-        Dim iTotalLines As Integer
+        Dim iTotalSets As Integer
         Dim line As String
 
         ' Just finished an old set of duplicates.  It's going to be erased.  So move the one before it to
@@ -438,7 +436,7 @@ Public Class frmDups
         FileOpen(hDataExactFound, fileDataExactFound, OpenMode.Input, OpenAccess.Read, OpenShare.Shared)
         Dim bCopyLine As Boolean = True
         Dim iTempSetNumber As Integer = -1
-        iTotalLines = 0
+        iTotalSets = 0
 
         While Not EOF(hDataExactFound)
             line = LineInput(hDataExactFound)
@@ -448,8 +446,8 @@ Public Class frmDups
                 If iTempSetNumber = currentSetNumber Then ' If this is the current set, exclude it from the temp file
                     bCopyLine = False
                 Else
-                    iTotalLines += 1
-                    PrintLine(hTemp, "#set " & iTotalLines)
+                    iTotalSets += 1
+                    PrintLine(hTemp, "#set " & iTotalSets)
                 End If
 
             Else
@@ -484,7 +482,7 @@ Public Class frmDups
         ' Create a blank temp file to retain the unprocessed sets
         ' Copy each set to the temp file, leaving out the listed files
 
-        Dim line, sTitle, sStats As String
+        Dim line, sFile, sStats As String
 
         asFileList = LCase(asFileList)
         ' Create a blank temp file to retain the unprocessed sets
@@ -501,7 +499,7 @@ Public Class frmDups
 
         iCount = 0
         sStats = ""
-        sTitle = ""
+        sFile = ""
         iTotalSets = 0
         While Not EOF(hDataExactFound)
 
@@ -518,13 +516,13 @@ Public Class frmDups
 
             Else
 
-                sTitle = Trim(stripTabs(line))
+                sFile = Trim(stripTabs(line))
                 ' Reads the stats line that pairs with the path line, so both are kept or dropped
                 ' together.
                 sStats = LineInput(hDataExactFound)
 
-                sTitle = "*" & LCase(sTitle) & "*"
-                If InStr(asFileList, sTitle) = 0 Then
+                sFile = "*" & LCase(sFile) & "*"
+                If InStr(asFileList, sFile) = 0 Then
                     iCount += 1
                     PrintLine(hTemp, line)
                     PrintLine(hTemp, sStats)
