@@ -30,12 +30,12 @@ Module modDetect
         ' Opened in Append mode. The earlier delete makes each run start with an empty report.
         FileOpen(hDataExactFound, fileDataExactFound, OpenMode.Append)
 
-        Dim bFilenameIsTheSameCount As Integer
+        Dim iSetCount As Integer
         Dim bFirstLineOfSet As Boolean
         Dim sDateLast As String
-        Dim sFile As String
+        Dim sKey As String
         Dim sFilename As String
-        Dim sFileOriginal As String
+        Dim sKeyOriginal As String
         Dim sFileOriginalName As String
         Dim sFileOriginalDate As String
         Dim sFileOriginalLOF As String
@@ -46,7 +46,7 @@ Module modDetect
 
         'loop thru hDataExact
         'compare filenames, so keep two variables in memory
-        bFilenameIsTheSameCount = 0
+        iSetCount = 0
         bFirstLineOfSet = True
         Do While Not EOF(hDataExact)
             'get next line
@@ -55,7 +55,7 @@ Module modDetect
             'get current line's file data
             siPos = InStr(sLine, " > ")
             ' Every line must contain " > ", since a siPos of 0 would make Left fail.
-            sFile = Left(sLine, siPos - 1)
+            sKey = Left(sLine, siPos - 1)
             sFilename = Mid(sLine, siPos + 3)
 
             sLineParsed = sFilename
@@ -66,15 +66,14 @@ Module modDetect
             parseFileLOFDate(sLineParsed, sFilename, sLOF, sDateLast)
 
             'compare this line with the "original" line above
-            If sFile = sFileOriginal Then
+            If sKey = sKeyOriginal Then
                 'found exact match
 
                 If bFirstLineOfSet Then
                     'if this is first line of set to print, print original file line
-                    bFilenameIsTheSameCount = bFilenameIsTheSameCount + 1
-                    ' bFilenameIsTheSameCount counts sets, so sets are numbered 1, 2, 3 in order
-                    ' of appearance.
-                    PrintLine(hDataExactFound, "#set " & bFilenameIsTheSameCount)
+                    iSetCount = iSetCount + 1
+                    ' Sets are numbered 1, 2, 3 in order of appearance.
+                    PrintLine(hDataExactFound, "#set " & iSetCount)
                     bFirstLineOfSet = False
                     ' The first file of a set is written once with one tab, and its duplicates
                     ' with two.
@@ -91,7 +90,7 @@ Module modDetect
                 sFileOriginalName = sFilename
                 sFileOriginalLOF = sLOF
                 sFileOriginalDate = sDateLast
-                sFileOriginal = sFile
+                sKeyOriginal = sKey
             End If
         Loop
 
