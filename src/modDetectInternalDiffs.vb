@@ -230,38 +230,38 @@ sortdone:
 
             ' now we have all the files sorted by quick chksum
             ' add them to a collection where they match
-            Dim lngSubMatchLOF As Double
-            Dim acFilesSubMatchLOF As Collection
-            acFilesSubMatchLOF = New Collection
+            Dim dSubMatchChkSum As Double
+            Dim acFilesSubMatch As Collection
+            acFilesSubMatch = New Collection
             ' The start value is below -1, so the first file always opens a new run.
-            lngSubMatchLOF = -9999999999.0#
+            dSubMatchChkSum = -9999999999.0#
             For i = 1 To acSortedFiles.Count
                 Dim cFile1 As clsFile
                 cFile1 = acSortedFiles.Item(i)
-                If cFile1.QuickChkSum <> lngSubMatchLOF Then
+                If cFile1.QuickChkSum <> dSubMatchChkSum Then
                     ' do we have processing to do (> 2 items)
-                    If acFilesSubMatchLOF Is Nothing Then
-                        acFilesSubMatchLOF = New Collection
-                        acFilesSubMatchLOF.Add(cFile1)
+                    If acFilesSubMatch Is Nothing Then
+                        acFilesSubMatch = New Collection
+                        acFilesSubMatch.Add(cFile1)
                     Else
                         ' The first file finds an empty collection, so nothing is processed before
                         ' it.
-                        If acFilesSubMatchLOF.Count > 0 Then
+                        If acFilesSubMatch.Count > 0 Then
                             ' same?
-                            ProcessFileVersionsBasedOnChkSums(acFilesSubMatchLOF, ofrmScanStatus)
+                            ProcessFileVersionsBasedOnChkSums(acFilesSubMatch, ofrmScanStatus)
                         End If
-                        acFilesSubMatchLOF = New Collection
-                        acFilesSubMatchLOF.Add(cFile1)
+                        acFilesSubMatch = New Collection
+                        acFilesSubMatch.Add(cFile1)
                     End If
-                    lngSubMatchLOF = cFile1.QuickChkSum
+                    dSubMatchChkSum = cFile1.QuickChkSum
                 Else
-                    acFilesSubMatchLOF.Add(cFile1)
+                    acFilesSubMatch.Add(cFile1)
 
                 End If
             Next i
-            If Not acFilesSubMatchLOF Is Nothing Then
-                If acFilesSubMatchLOF.Count > 0 Then
-                    ProcessFileVersionsBasedOnChkSums(acFilesSubMatchLOF, ofrmScanStatus)
+            If Not acFilesSubMatch Is Nothing Then
+                If acFilesSubMatch.Count > 0 Then
+                    ProcessFileVersionsBasedOnChkSums(acFilesSubMatch, ofrmScanStatus)
                     ' same?
                 End If
             End If
@@ -313,35 +313,35 @@ sortdone:
 
             ' now we have all the files sorted by chksum
             ' add them to a collection where they match
-            Dim lngSubMatchLOF As Double
-            Dim acFilesSubMatchLOF As Collection
-            acFilesSubMatchLOF = New Collection
-            lngSubMatchLOF = -9999999999.0#
+            Dim dSubMatchChkSum As Double
+            Dim acFilesSubMatch As Collection
+            acFilesSubMatch = New Collection
+            dSubMatchChkSum = -9999999999.0#
             For i = 1 To acSortedFiles.Count
                 Dim cFile1 As clsFile
                 cFile1 = acSortedFiles.Item(i)
-                If cFile1.ChkSum <> lngSubMatchLOF Then
+                If cFile1.ChkSum <> dSubMatchChkSum Then
                     ' do we have processing to do (> 2 items)
-                    If acFilesSubMatchLOF Is Nothing Then
-                        acFilesSubMatchLOF = New Collection
-                        acFilesSubMatchLOF.Add(cFile1)
+                    If acFilesSubMatch Is Nothing Then
+                        acFilesSubMatch = New Collection
+                        acFilesSubMatch.Add(cFile1)
                     Else
-                        If acFilesSubMatchLOF.Count > 0 Then
+                        If acFilesSubMatch.Count > 0 Then
                             ' same?
-                            ProcessInternalDiffsForFiles(acFilesSubMatchLOF, ofrmScanStatus)
+                            ProcessInternalDiffsForFiles(acFilesSubMatch, ofrmScanStatus)
                         End If
-                        acFilesSubMatchLOF = New Collection
-                        acFilesSubMatchLOF.Add(cFile1)
+                        acFilesSubMatch = New Collection
+                        acFilesSubMatch.Add(cFile1)
                     End If
-                    lngSubMatchLOF = cFile1.ChkSum
+                    dSubMatchChkSum = cFile1.ChkSum
                 Else
-                    acFilesSubMatchLOF.Add(cFile1)
+                    acFilesSubMatch.Add(cFile1)
 
                 End If
             Next i
-            If Not acFilesSubMatchLOF Is Nothing Then
-                If acFilesSubMatchLOF.Count > 0 Then
-                    ProcessInternalDiffsForFiles(acFilesSubMatchLOF, ofrmScanStatus)
+            If Not acFilesSubMatch Is Nothing Then
+                If acFilesSubMatch.Count > 0 Then
+                    ProcessInternalDiffsForFiles(acFilesSubMatch, ofrmScanStatus)
                     ' same?
                 End If
             End If
@@ -390,7 +390,7 @@ nextset:
             Dim lngGroupFileCount As Integer
 
             lngGroupFileCount = 0
-            Dim int As Integer
+            Dim k As Integer
             If acFiles.Count > 1 Then
                 Dim lngCurrentVersion As Integer
                 ' Every Version held by two or more files is one set, wherever its files stand.
@@ -413,8 +413,8 @@ nextset:
                         tempSetNumber += 1
                         PrintLine(hTemp, "#set " & tempSetNumber)
 
-                        For int = 0 To ioArray.Count - 1
-                            PrintLine(hTemp, ioArray.Item(int))
+                        For k = 0 To ioArray.Count - 1
+                            PrintLine(hTemp, ioArray.Item(k))
                         Next
                     End If
                 Next
