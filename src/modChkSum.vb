@@ -4,8 +4,8 @@ Module modChkSum
     ''' missing, and -1 on cancel. Byte order does not count, so "AB" and "BA" give the same sum.
     ''' </summary>
     Public Function FileChkSum(ByVal asFile As String, ByRef ofrmScanStatus As frmScanStatus) As Double
-        Dim fileNum As Integer, sTot As Double, sBuf10000 As String, sBuf1000 As String, sBuf100 As String, sBuf10 As String, sBuf1 As String, I As Integer, bytesLeft As Long, lngScale As Long
-        sTot = 0
+        Dim fileNum As Integer, dTot As Double, sBuf10000 As String, sBuf1000 As String, sBuf100 As String, sBuf10 As String, sBuf1 As String, I As Integer, bytesLeft As Long, lngScale As Long
+        dTot = 0
         If System.IO.File.Exists(asFile) = True Then
             fileNum = FreeFile()
             Try
@@ -39,33 +39,33 @@ Module modChkSum
                         FileGet(fileNum, sBuf10000)
                         bytesLeft = bytesLeft - 10000
                         For I = 1 To 10000
-                            sTot = sTot + Asc(Mid(sBuf10000, I, 1))
+                            dTot = dTot + Asc(Mid(sBuf10000, I, 1))
                         Next I
                     Else
                         If bytesLeft >= 1000 Then
                             FileGet(fileNum, sBuf1000)
                             bytesLeft = bytesLeft - 1000
                             For I = 1 To 1000
-                                sTot = sTot + Asc(Mid(sBuf1000, I, 1))
+                                dTot = dTot + Asc(Mid(sBuf1000, I, 1))
                             Next I
                         Else
                             If bytesLeft >= 100 Then
                                 FileGet(fileNum, sBuf100)
                                 bytesLeft = bytesLeft - 100
                                 For I = 1 To 100
-                                    sTot = sTot + Asc(Mid(sBuf100, I, 1))
+                                    dTot = dTot + Asc(Mid(sBuf100, I, 1))
                                 Next I
                             Else
                                 If bytesLeft >= 10 Then
                                     FileGet(fileNum, sBuf10)
                                     bytesLeft = bytesLeft - 10
                                     For I = 1 To 10
-                                        sTot = sTot + Asc(Mid(sBuf10, I, 1))
+                                        dTot = dTot + Asc(Mid(sBuf10, I, 1))
                                     Next I
                                 Else
                                     FileGet(fileNum, sBuf1)
                                     bytesLeft = bytesLeft - 1
-                                    sTot = sTot + Asc(sBuf1)
+                                    dTot = dTot + Asc(sBuf1)
                                 End If
                             End If
                         End If
@@ -81,14 +81,14 @@ Module modChkSum
         ' CancelScan is read after the file is closed, so a cancel returns -1 instead of a partial
         ' sum.
         If CancelScan = True Then Return -1
-        Return sTot
+        Return dTot
     End Function
     ''' <summary>
     ''' Sums only the first 20 bytes as a cheap check. It returns 0 when the file is missing.
     ''' </summary>
     Public Function FileQuickChkSum(ByVal asFile As String) As Double
-        Dim fileNum As Integer, sTot As Double, sBuf20 As String, I As Integer
-        sTot = Nothing
+        Dim fileNum As Integer, dTot As Double, sBuf20 As String, I As Integer
+        dTot = 0
         If System.IO.File.Exists(asFile) = True Then
             fileNum = FreeFile()
             Try
@@ -96,7 +96,7 @@ Module modChkSum
                 sBuf20 = StrDup(20, " ")
                 FileGet(fileNum, sBuf20)
                 For I = 1 To 20
-                    sTot = sTot + Asc(Mid(sBuf20, I, 1))
+                    dTot = dTot + Asc(Mid(sBuf20, I, 1))
                 Next I
             Catch errBuf As Exception
                 System.Diagnostics.Debug.WriteLine(errBuf.Message)
@@ -104,6 +104,6 @@ Module modChkSum
                 FileClose(fileNum)
             End Try
         End If
-        FileQuickChkSum = sTot
+        FileQuickChkSum = dTot
     End Function
 End Module
